@@ -59,4 +59,22 @@ Partial Public Class DatabaseInitializer
 
         Return rezultat
     End Function
+
+    Private Function CreateBazaPoste(ByVal dbKomanda As SQLiteCommand) As String
+        Dim rezultat As String = String.Empty
+        Dim sNaredba As String = "CREATE TABLE IF NOT EXISTS Poste (
+    ID     INTEGER PRIMARY KEY,
+    Posta  TEXT    NOT NULL,
+    Mjesto TEXT    NOT NULL
+);"
+
+        dbKomanda.CommandText = sNaredba
+        Try
+            dbKomanda.ExecuteNonQuery()
+        Catch ex As Exception
+            rezultat &= "Greška kod izvršavanja naredbe: " & vbNewLine & sNaredba & vbNewLine & "Opis greške: " & ex.Message & vbNewLine & vbNewLine
+        End Try
+
+        Return rezultat
+    End Function
 End Class
