@@ -36,10 +36,10 @@ Partial Public Class DatabaseInitializer
                 imaDodatak = True
             End If
             ' When ID_Firme is not 0, only Baza.db goes into a subfolder named after the company.
-            ' For example, ID_Firme 7 gives ...\ExampleFakturiranje\7\Baza.db. The language, log,
+            ' For example, ID_Firme 7 gives ...\DrabeRauriranje\7\Baza.db. The language, log,
             ' vehicle and postal databases always stay directly under AplicationdataPath and are
             ' shared by all companies.
-            AplicationdataPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Example d.o.o.", "ExampleFakturiranje")
+            AplicationdataPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Drabera d.o.o.", "DrabeRauriranje")
             If imaDodatak Then
                 strKonekcija = String.Format("Data Source={0}\{1}\Baza.db;Version=3;New=True;Compress=True;", AplicationdataPath, ID_Firme.ToString).Replace("\", "/")
             Else
