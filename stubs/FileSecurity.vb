@@ -4,20 +4,6 @@
 ' for the program's own calls. The file work goes to System.IO; the security rules are kept in
 ' memory for each full path and never reach the disk.
 
-Friend Module SecurityPravila
-    Friend ReadOnly Pravila As New Dictionary(Of String, Security.AccessControl.ObjectSecurity)
-
-    Friend Function Kljuc(path As String) As String
-        Return IO.Path.GetFullPath(path.Replace("\"c, IO.Path.DirectorySeparatorChar))
-    End Function
-
-    Friend Function Procitaj(Of T As {Security.AccessControl.ObjectSecurity, New})(path As String) As T
-        Dim pravilo As Security.AccessControl.ObjectSecurity = Nothing
-        If Pravila.TryGetValue(Kljuc(path), pravilo) Then Return DirectCast(pravilo, T)
-        Return New T()
-    End Function
-End Module
-
 Friend Class Directory
     Public Shared Function Exists(path As String) As Boolean
         Return IO.Directory.Exists(path)
@@ -37,41 +23,38 @@ Friend Class Directory
     End Function
 
     Public Shared Function GetAccessControl(path As String) As Security.AccessControl.DirectorySecurity
-        Return Procitaj(Of Security.AccessControl.DirectorySecurity)(path)
+        Return New DirectoryInfo(path).GetAccessControl()
     End Function
 
     Public Shared Sub SetAccessControl(path As String, security As Security.AccessControl.DirectorySecurity)
-        Pravila(Kljuc(path)) = security
+        Call New DirectoryInfo(path).SetAccessControl(security)
     End Sub
 End Class
 
 Friend Class DirectoryInfo
-    Private ReadOnly info As IO.DirectoryInfo
+    Inherits ZapisSigurnosti(Of Security.AccessControl.DirectorySecurity)
 
     Public Sub New(path As String)
-        info = New IO.DirectoryInfo(path)
-    End Sub
-
-    Public WriteOnly Property Attributes As IO.FileAttributes
-        Set(value As IO.FileAttributes)
-            info.Attributes = value
-        End Set
-    End Property
-
-    Public Function GetAccessControl() As Security.AccessControl.DirectorySecurity
-        Return Directory.GetAccessControl(info.FullName)
-    End Function
-
-    Public Sub SetAccessControl(security As Security.AccessControl.DirectorySecurity)
-        Directory.SetAccessControl(info.FullName, security)
+        MyBase.New(New IO.DirectoryInfo(path))
     End Sub
 End Class
 
 Friend Class FileInfo
-    Private ReadOnly info As IO.FileInfo
+    Inherits ZapisSigurnosti(Of Security.AccessControl.FileSecurity)
 
     Public Sub New(path As String)
-        info = New IO.FileInfo(path)
+        MyBase.New(New IO.FileInfo(path))
+    End Sub
+End Class
+
+Friend MustInherit Class ZapisSigurnosti(Of T As {Security.AccessControl.ObjectSecurity, New})
+    Private Shared ReadOnly Pravila As New Dictionary(Of String, T)
+    Private ReadOnly info As IO.FileSystemInfo
+    Private ReadOnly kljuc As String
+
+    Protected Sub New(info As IO.FileSystemInfo)
+        Me.info = info
+        kljuc = info.FullName.Replace("\"c, IO.Path.DirectorySeparatorChar)
     End Sub
 
     Public WriteOnly Property Attributes As IO.FileAttributes
@@ -80,11 +63,14 @@ Friend Class FileInfo
         End Set
     End Property
 
-    Public Function GetAccessControl() As Security.AccessControl.FileSecurity
-        Return Procitaj(Of Security.AccessControl.FileSecurity)(info.FullName)
+    ' What SetAccessControl stored for this path, or a new, empty rule set.
+    Public Function GetAccessControl() As T
+        Dim pravilo As T = Nothing
+        If Pravila.TryGetValue(kljuc, pravilo) Then Return pravilo
+        Return New T()
     End Function
 
-    Public Sub SetAccessControl(security As Security.AccessControl.FileSecurity)
-        Pravila(Kljuc(info.FullName)) = security
+    Public Sub SetAccessControl(security As T)
+        Pravila(kljuc) = security
     End Sub
 End Class
