@@ -2774,7 +2774,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2796,7 +2796,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2806,7 +2806,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
                                 WHERE ID = FakturaNormativ.IDFakturaArtikli
                            )
                ) AS Kolicina,
-           3 AS VrstaDokumenta,
+           1 AS VrstaDokumenta,
            t3.Naziv AS PartnerNaziv,
            IDArtikal,
            CASE WHEN (
@@ -2823,7 +2823,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE Artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2845,7 +2845,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2855,7 +2855,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
                                 WHERE ID = FakturaMaloNormativ.IDFakturaArtikli
                            )
                ) AS Kolicina,
-           3 AS VrstaDokumenta,
+           2 AS VrstaDokumenta,
            t3.Naziv AS PartnerNaziv,
            IDArtikal,
            CASE WHEN (
@@ -2872,7 +2872,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE Artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2888,7 +2888,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2909,7 +2909,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE Artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2925,7 +2925,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2935,7 +2935,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
                                 WHERE ID = DostavnicaMaloNormativ.IDDostavnicaArtikli
                            )
                ) AS Kolicina,
-           3 AS VrstaDokumenta,
+           4 AS VrstaDokumenta,
            t3.Naziv AS PartnerNaziv,
            IDArtikal,
            1 AS Broji
@@ -2946,7 +2946,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE Artikal = 1 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -2961,7 +2961,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            LEFT OUTER JOIN
            Partneri t3 ON t1.Partner = t3.ID
      WHERE storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID,
            Datum,
            Broj,
@@ -2976,7 +2976,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            LEFT OUTER JOIN
            Partneri t3 ON t1.IDPartner = t3.ID
      WHERE storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID,
            Datum,
            Broj,
@@ -2991,7 +2991,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            LEFT OUTER JOIN
            Partneri t3 ON t1.Partner = t3.ID
      WHERE storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID,
            Datum,
            Broj,
@@ -3012,7 +3012,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            LEFT OUTER JOIN
            Partneri t3 ON t1.Partner = t3.ID
      WHERE storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID,
            Datum,
            Broj,
@@ -3027,7 +3027,7 @@ CREATE VIEW IF NOT EXISTS ArtikalDnevnikNovi AS
            LEFT OUTER JOIN
            Partneri t3 ON t1.Partner = t3.ID
      WHERE storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID,
            Datum,
            Broj,
@@ -3363,7 +3363,7 @@ CREATE VIEW IF NOT EXISTS UslugaDnevnik AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 0 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -3385,7 +3385,7 @@ CREATE VIEW IF NOT EXISTS UslugaDnevnik AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 0 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -3407,7 +3407,7 @@ CREATE VIEW IF NOT EXISTS UslugaDnevnik AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 0 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,
@@ -3423,7 +3423,7 @@ CREATE VIEW IF NOT EXISTS UslugaDnevnik AS
            Partneri t3 ON t1.Partner = t3.ID
      WHERE artikal = 0 AND
            storno = 0
-    UNION
+    UNION ALL
     SELECT t1.ID AS ID,
            Datum,
            Broj,

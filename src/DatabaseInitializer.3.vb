@@ -382,11 +382,11 @@ Partial Public Class DatabaseInitializer
                 End Try
             End If
         End If
-        ' The Sucelje table is what sets ImaJezici. IDJezik is its primary key, so Sucelje holds
-        ' at most one row per language.
+        ' The Sucelje table is what sets ImaJezici. Like Rijeci, it holds any number of labels per
+        ' language.
         If Not ImaJezici Then
             ' ne postoji table Sucelje
-            dbKomanda.CommandText = "CREATE  TABLE Sucelje (IDJezik INTEGER PRIMARY KEY  NOT NULL , Sta TEXT NOT NULL , Vrijednost TEXT NOT NULL )"
+            dbKomanda.CommandText = "CREATE  TABLE Sucelje (IDJezik INTEGER NOT NULL , Sta TEXT NOT NULL , Vrijednost TEXT NOT NULL )"
             dbKomanda.ExecuteNonQuery()
         End If
         ' The four tables share one layout. Osnovni is 0 unless an insert sets it.

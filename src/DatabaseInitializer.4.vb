@@ -119,8 +119,7 @@ CREATE TABLE IF NOT EXISTS Rijeci (
 );
 
 CREATE TABLE IF NOT EXISTS Sucelje (
-    IDJezik    INTEGER PRIMARY KEY
-                       NOT NULL,
+    IDJezik    INTEGER NOT NULL,
     Sta        TEXT    NOT NULL,
     Vrijednost TEXT    NOT NULL
 );

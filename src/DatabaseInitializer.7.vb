@@ -4,9 +4,10 @@ Partial Public Class DatabaseInitializer
     ''' on an in-memory database, and its tables, indexes and views are compared with the file's:
     ''' a missing table is created, a missing column is added, a table whose column carries
     ''' another declared type is rebuilt by PostelajTipovePodataka, and then each missing index
-    ''' and view is created. ProvijeraAvansi and Promijene follow, and Verzije gets the layout's
-    ''' version when the file's is lower. A failing statement throws, so the caller rolls the
-    ''' whole upgrade back; the return value is String.Empty.
+    ''' and view is created, and each view that reads otherwise is made anew. ProvijeraAvansi and
+    ''' Promijene follow, and Verzije gets the layout's version when the file's is lower. A failing
+    ''' statement throws, so the caller rolls the whole upgrade back; the return value is
+    ''' String.Empty.
     ''' </summary>
     Private Function UpdateTablice(ByVal Postojece As DataTable, ByVal dbKomanda As SQLite.SQLiteCommand, ByVal SQLreader As SQLite.SQLiteDataReader, ByVal _AppPath As String) As String
         Using dbIzgled As New SQLite.SQLiteConnection("Data Source=:memory:;Version=3;")
@@ -35,10 +36,14 @@ Partial Public Class DatabaseInitializer
                         DodajStupce(naziv, Stupci, dbKomanda)
                     End If
                 Else
+                    ' A view that reads otherwise than the layout's holds no rows, so it is made anew.
                     dbKomanda.Parameters.Clear()
                     dbKomanda.Parameters.AddWithValue("@naziv", naziv)
-                    dbKomanda.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE name = @naziv COLLATE NOCASE"
+                    dbKomanda.Parameters.AddWithValue("@sql", Objekt("sql").ToString)
+                    dbKomanda.CommandText = "SELECT COUNT(*) FROM sqlite_master WHERE name = @naziv COLLATE NOCASE AND (type <> 'view' OR sql = @sql)"
                     If CInt(dbKomanda.ExecuteScalar) = 0 Then
+                        dbKomanda.CommandText = "DROP VIEW IF EXISTS [" & naziv & "]"
+                        dbKomanda.ExecuteNonQuery()
                         dbKomanda.CommandText = Objekt("sql").ToString
                         dbKomanda.ExecuteNonQuery()
                     End If
