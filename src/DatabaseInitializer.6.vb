@@ -102,8 +102,9 @@ Partial Public Class DatabaseInitializer
 
                 Catch ex As Exception
                     ' The transaction is still Nothing when the failure happens before
-                    ' BeginTransaction, for example on Open or on the schema query.
-                    If Not transakcija Is Nothing Then transakcija.Rollback()
+                    ' BeginTransaction, for example on Open or on the schema query, and has no
+                    ' connection once it is committed, for example when VACUUM fails.
+                    If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
                     ' The connection string is appended so the message shows which database file
                     ' failed.
                     bSQLGreska = ex.Message & vbCrLf & "P=" & strKonekcija
@@ -123,53 +124,50 @@ Partial Public Class DatabaseInitializer
 
 
             strKonekcija = String.Empty
-            If Not File.Exists(Path.Combine(AplicationdataPath, "Jezici.sqlite")) Then
+            strKonekcija = String.Format("Data Source={0}\Jezici.sqlite;Version=3;New=True;Compress=True", AplicationdataPath).Replace("\", "/")
+            Using dbConekcija As New SQLiteConnection(strKonekcija)
+                Try
+                    dbConekcija.Open()
+                    dbKomanda = New SQLiteCommand("SELECT name, sql, type FROM SQLITE_MASTER where type='table'", dbConekcija)
+                    SQLreader = dbKomanda.ExecuteReader()
+                    GlavnefirmetablePostojece.Rows.Clear()
+                    With SQLreader
+                        Do While .Read
+                            GlavnefirmetablePostojece.Rows.Add(.Item(0), .Item(1), .Item(2))
+                        Loop
+                        .Close()
+                    End With
+                    Dim drTablice As DataRow() = GlavnefirmetablePostojece.Select("type = 'table'", "naziv")
 
-                strKonekcija = String.Format("Data Source={0}\Jezici.sqlite;Version=3;New=True;Compress=True", AplicationdataPath).Replace("\", "/")
-                Using dbConekcija As New SQLiteConnection(strKonekcija)
-                    Try
-                        dbConekcija.Open()
-                        dbKomanda = New SQLiteCommand("SELECT name, sql, type FROM SQLITE_MASTER where type='table'", dbConekcija)
-                        SQLreader = dbKomanda.ExecuteReader()
-                        GlavnefirmetablePostojece.Rows.Clear()
-                        With SQLreader
-                            Do While .Read
-                                GlavnefirmetablePostojece.Rows.Add(.Item(0), .Item(1), .Item(2))
-                            Loop
-                            .Close()
-                        End With
-                        Dim drTablice As DataRow() = GlavnefirmetablePostojece.Select("type = 'table'", "naziv")
+                    If drTablice.Length > 0 Then
+                        transakcija = dbConekcija.BeginTransaction
+                        UpdateTabliceJezici(drTablice, dbKomanda)
+                        transakcija.Commit()
+                    Else
+                        dbKomanda.CommandText = "PRAGMA foreign_keys = 'off'"
+                        dbKomanda.ExecuteNonQuery()
 
-                        If drTablice.Length > 0 Then
-                            transakcija = dbConekcija.BeginTransaction
-                            UpdateTabliceJezici(drTablice, dbKomanda)
-                            transakcija.Commit()
-                        Else
-                            dbKomanda.CommandText = "PRAGMA foreign_keys = 'off'"
-                            dbKomanda.ExecuteNonQuery()
+                        transakcija = dbConekcija.BeginTransaction
+                        bSQLGreska = CreateBazaJezici(dbKomanda)
+                        transakcija.Commit()
 
-                            transakcija = dbConekcija.BeginTransaction
-                            bSQLGreska = CreateBazaJezici(dbKomanda)
-                            transakcija.Commit()
-
-                            dbKomanda.CommandText = "PRAGMA foreign_keys = 'on'"
-                            dbKomanda.ExecuteNonQuery()
-                        End If
-
-                    Catch ex As Exception
-                        transakcija.Rollback()
-                        bSQLGreska = ex.Message
-                    Finally
-                        transakcija = Nothing
-                        dbConekcija.Close()
-                    End Try
-                    If bSQLGreska.Length > 0 Then
-                        MsgBox(bSQLGreska)
-                        Exit Sub
+                        dbKomanda.CommandText = "PRAGMA foreign_keys = 'on'"
+                        dbKomanda.ExecuteNonQuery()
                     End If
 
-                End Using
-            End If
+                Catch ex As Exception
+                    If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
+                    bSQLGreska = ex.Message
+                Finally
+                    transakcija = Nothing
+                    dbConekcija.Close()
+                End Try
+                If bSQLGreska.Length > 0 Then
+                    MsgBox(bSQLGreska)
+                    Exit Sub
+                End If
+
+            End Using
 
             ' The log database is only created when its file is missing. An existing file is never
             ' opened here.
@@ -194,7 +192,7 @@ Partial Public Class DatabaseInitializer
                             transakcija.Commit()
                         End If
                     Catch ex As Exception
-                        transakcija.Rollback()
+                        If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
                         bSQLGreska = ex.Message
                     Finally
                         dbConekcija.Close()
@@ -230,7 +228,7 @@ Partial Public Class DatabaseInitializer
                             transakcija.Commit()
                         End If
                     Catch ex As Exception
-                        transakcija.Rollback()
+                        If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
                         bSQLGreska = ex.Message
                     Finally
                         dbConekcija.Close()
@@ -260,7 +258,7 @@ Partial Public Class DatabaseInitializer
                     dbKomanda.CommandText = "PRAGMA foreign_keys = 'on'"
                     dbKomanda.ExecuteNonQuery()
                 Catch ex As Exception
-                    transakcija.Rollback()
+                    If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
                     bSQLGreska = ex.Message
                 Finally
                     dbConekcija.Close()
@@ -328,10 +326,10 @@ Partial Public Class DatabaseInitializer
                 Dim FS As New FileStream(_AppPath & "/Promijene.txt", FileMode.Open)
                 Dim SR As New StreamReader(FS)
                 nizPromijene = SR.ReadToEnd
-                dbkomanda.CommandText = nizPromijene
-                dbkomanda.ExecuteNonQuery()
                 SR.Close()
                 FS.Close()
+                dbkomanda.CommandText = nizPromijene
+                dbkomanda.ExecuteNonQuery()
                 File.Delete(_AppPath & "/Promijene.txt")
             Catch ex As Exception
 
