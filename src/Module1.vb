@@ -90,6 +90,7 @@ Module Module1
 
                         Next
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
 
                     FilesSecurity(idRefrence1, args(1).Split("¸".ToCharArray)(1))
@@ -116,6 +117,7 @@ Module Module1
 
                         Next
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
 
                     FilesSecurity(idRefrence1, podaci(0))
@@ -151,10 +153,6 @@ Module Module1
             Throw New FileNotFoundException()
         End If
 
-        If System.IO.File.Exists(destinationFile) Then
-            System.IO.File.Delete(destinationFile)
-        End If
-
         Dim fsIn As System.IO.FileStream = Nothing
         Dim fsOut As System.IO.FileStream = Nothing
         Dim gzip As GZipStream = Nothing
@@ -188,6 +186,10 @@ Module Module1
                 End If
                 origByteCnt = origByteCnt + readByteCnt
             Loop
+
+            If System.IO.File.Exists(destinationFile) Then
+                System.IO.File.Delete(destinationFile)
+            End If
 
             fsOut = New System.IO.FileStream(destinationFile, System.IO.FileMode.Create)
             fsOut.Write(data, 0, origByteCnt)
@@ -506,7 +508,7 @@ Module Module1
     Private Function FilesSecurity(nesto As IdentityReference, DataPath As String, Optional subdirectories As Boolean = True) As Boolean
         Dim bs As Boolean = True
         For Each File As String In {"Baza.db", "Auti.db", "Jezici.sqlite", "Poste.sqlite", "FakturiranjeLog.db", "Logo.png",
-                          "Licenca.license", "Updater.zip", "KPD2025.xlsx"}
+                          "Licenca.license", "KPD2025.xlsx"}
             If System.IO.File.Exists(DataPath & "\" & File) Then
                 Dim MyFile As New FileInfo(DataPath & "\" & File)
                 MyFile.Attributes = FileAttributes.Normal
