@@ -13,10 +13,10 @@ Partial Public Class DatabaseInitializer
     Public Sub New(ID_Firme As Integer, Optional _DirectoryPath As String = "")
         Dim AplicationdataPath As String = String.Empty
         Dim strKonekcija As String
-        Dim bSQLGreska As String
+        Dim strSQLGreska As String
         NapraviPodDirektorije(0)
         strKonekcija = String.Empty
-        bSQLGreska = String.Empty
+        strSQLGreska = String.Empty
         ' A path with an extension is taken as a file path and only its folder is used. When a
         ' path is given, ID_Firme is ignored and imaDodatak is left unchanged.
         If Not _DirectoryPath Is Nothing AndAlso _DirectoryPath.Length > 0 Then
@@ -80,7 +80,7 @@ Partial Public Class DatabaseInitializer
                     ' and any failure rolls back to the old schema.
                     If GlavnefirmetablePostojece.Select("type = 'table'", "naziv").Length > 0 Then
                         transakcija = dbConekcija.BeginTransaction
-                        bSQLGreska = UpdateTablice(GlavnefirmetablePostojece, dbKomanda, SQLreader, AplicationdataPath)
+                        strSQLGreska = UpdateTablice(GlavnefirmetablePostojece, dbKomanda, SQLreader, AplicationdataPath)
                         transakcija.Commit()
 
                     Else
@@ -88,7 +88,7 @@ Partial Public Class DatabaseInitializer
                         dbKomanda.ExecuteNonQuery()
 
                         transakcija = dbConekcija.BeginTransaction
-                        bSQLGreska = CreateDatabase(dbKomanda)
+                        strSQLGreska = CreateDatabase(dbKomanda)
                         transakcija.Commit()
 
                         dbKomanda.CommandText = "PRAGMA foreign_keys = 'on'"
@@ -107,20 +107,20 @@ Partial Public Class DatabaseInitializer
                     If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
                     ' The connection string is appended so the message shows which database file
                     ' failed.
-                    bSQLGreska = ex.Message & vbCrLf & "P=" & strKonekcija
+                    strSQLGreska = ex.Message & vbCrLf & "P=" & strKonekcija
                 Finally
                     dbConekcija.Close()
                     transakcija = Nothing
                 End Try
                 ' The first error is shown and the constructor stops, so none of the later
                 ' databases are touched.
-                If bSQLGreska.Length > 0 Then
-                    MsgBox(bSQLGreska)
+                If strSQLGreska.Length > 0 Then
+                    MsgBox(strSQLGreska)
                     Exit Sub
                 End If
 
             End Using
-            bSQLGreska = String.Empty
+            strSQLGreska = String.Empty
 
 
             strKonekcija = String.Empty
@@ -148,7 +148,7 @@ Partial Public Class DatabaseInitializer
                         dbKomanda.ExecuteNonQuery()
 
                         transakcija = dbConekcija.BeginTransaction
-                        bSQLGreska = CreateBazaJezici(dbKomanda)
+                        strSQLGreska = CreateBazaJezici(dbKomanda)
                         transakcija.Commit()
 
                         dbKomanda.CommandText = "PRAGMA foreign_keys = 'on'"
@@ -157,13 +157,13 @@ Partial Public Class DatabaseInitializer
 
                 Catch ex As Exception
                     If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
-                    bSQLGreska = ex.Message
+                    strSQLGreska = ex.Message
                 Finally
                     transakcija = Nothing
                     dbConekcija.Close()
                 End Try
-                If bSQLGreska.Length > 0 Then
-                    MsgBox(bSQLGreska)
+                If strSQLGreska.Length > 0 Then
+                    MsgBox(strSQLGreska)
                     Exit Sub
                 End If
 
@@ -172,7 +172,7 @@ Partial Public Class DatabaseInitializer
             ' The log database is only created when its file is missing. An existing file is never
             ' opened here.
             If Not File.Exists(Path.Combine(AplicationdataPath, "FakturiranjeLog.db")) Then
-                bSQLGreska = String.Empty
+                strSQLGreska = String.Empty
                 strKonekcija = String.Format("Data Source={0}\FakturiranjeLog.db;Version=3;New=True;Compress=True;", AplicationdataPath).Replace("\", "/")
                 Using dbConekcija As New SQLiteConnection(strKonekcija)
                     Try
@@ -193,13 +193,13 @@ Partial Public Class DatabaseInitializer
                         End If
                     Catch ex As Exception
                         If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
-                        bSQLGreska = ex.Message
+                        strSQLGreska = ex.Message
                     Finally
                         dbConekcija.Close()
                         transakcija = Nothing
                     End Try
-                    If bSQLGreska.Length > 0 Then
-                        MsgBox(bSQLGreska)
+                    If strSQLGreska.Length > 0 Then
+                        MsgBox(strSQLGreska)
                         Exit Sub
                     End If
 
@@ -208,7 +208,7 @@ Partial Public Class DatabaseInitializer
 
             ' Like the log, the vehicle database is only created when its file is missing.
             If Not File.Exists(Path.Combine(AplicationdataPath, "Auti.db")) Then
-                bSQLGreska = String.Empty
+                strSQLGreska = String.Empty
                 strKonekcija = String.Format("Data Source={0}\Auti.db;Version=3;New=True;Compress=True;", AplicationdataPath).Replace("\", "/")
                 Using dbConekcija As New SQLiteConnection(strKonekcija)
                     Try
@@ -229,20 +229,20 @@ Partial Public Class DatabaseInitializer
                         End If
                     Catch ex As Exception
                         If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
-                        bSQLGreska = ex.Message
+                        strSQLGreska = ex.Message
                     Finally
                         dbConekcija.Close()
                         transakcija = Nothing
                     End Try
-                    If bSQLGreska.Length > 0 Then
-                        MsgBox(bSQLGreska)
+                    If strSQLGreska.Length > 0 Then
+                        MsgBox(strSQLGreska)
                         Exit Sub
                     End If
 
                 End Using
             End If
 
-            bSQLGreska = String.Empty
+            strSQLGreska = String.Empty
             ' The postal database is opened and passed to CreateBazaPoste on every start, whether
             ' or not the file exists. As the last step, an error here is only shown.
             strKonekcija = String.Format("Data Source={0}\Poste.sqlite;Version=3;New=True;Compress=True;", AplicationdataPath).Replace("\", "/")
@@ -259,13 +259,13 @@ Partial Public Class DatabaseInitializer
                     dbKomanda.ExecuteNonQuery()
                 Catch ex As Exception
                     If Not transakcija Is Nothing AndAlso Not transakcija.Connection Is Nothing Then transakcija.Rollback()
-                    bSQLGreska = ex.Message
+                    strSQLGreska = ex.Message
                 Finally
                     dbConekcija.Close()
                     transakcija = Nothing
                 End Try
-                If bSQLGreska.Length > 0 Then
-                    MsgBox(bSQLGreska)
+                If strSQLGreska.Length > 0 Then
+                    MsgBox(strSQLGreska)
                 End If
             End Using
 

@@ -46,8 +46,8 @@ Module Module1
                 If args.Length = 4 Then
                     strPutDoInstalacionogFoldera = args(3)
                     Try
-                        Dim idRefrence As New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
-                        FilesSecurity(idRefrence, strPutDoInstalacionogFoldera)
+                        Dim korisnici As New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
+                        FilesSecurity(korisnici, strPutDoInstalacionogFoldera)
                     Catch ex As Exception
 
                     End Try
@@ -76,11 +76,11 @@ Module Module1
             Case "MOVE"
 
                 Try
-                    Dim idRefrence1 As IdentityReference = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
+                    Dim korisnici As IdentityReference = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
 
                     Dim podaci() As String = args(1).Split("¸".ToCharArray)
-                    MoveDirektoriji(podaci(0), podaci(1), idRefrence1)
-                    FiskalizacijaDirektoriji(podaci(0), podaci(1), idRefrence1)
+                    MoveDirektoriji(podaci(0), podaci(1), korisnici)
+                    FiskalizacijaDirektoriji(podaci(0), podaci(1), korisnici)
                     Dim otv As New DatabaseInitializer(0, args(1).Split("¸".ToCharArray)(1))
 
                     Try
@@ -93,7 +93,7 @@ Module Module1
                         MsgBox(ex.Message)
                     End Try
 
-                    FilesSecurity(idRefrence1, args(1).Split("¸".ToCharArray)(1))
+                    FilesSecurity(korisnici, args(1).Split("¸".ToCharArray)(1))
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
@@ -101,11 +101,11 @@ Module Module1
 
             Case "LICENCA"
                 Try
-                    Dim idRefrence1 As IdentityReference = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
+                    Dim korisnici As IdentityReference = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
 
                     Dim podaci() As String = args(1).Split("¸".ToCharArray)
 
-                    LicencaDirektoriji(podaci(0), CInt(podaci(1)), idRefrence1)
+                    LicencaDirektoriji(podaci(0), CInt(podaci(1)), korisnici)
 
                     Dim otv As New DatabaseInitializer(0, podaci(0))
 
@@ -120,7 +120,7 @@ Module Module1
                         MsgBox(ex.Message)
                     End Try
 
-                    FilesSecurity(idRefrence1, podaci(0))
+                    FilesSecurity(korisnici, podaci(0))
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
@@ -237,7 +237,7 @@ Module Module1
     ''' <summary>
     ''' Napravi od Licencnog Broja direktorije i dodijeli im ovlasti
     ''' </summary>
-    Private Function LicencaDirektoriji(DataPath As String, id_firme As Integer, nesto As IdentityReference) As Byte
+    Private Function LicencaDirektoriji(DataPath As String, id_firme As Integer, korisnici As IdentityReference) As Byte
 
         Dim Security As DirectorySecurity
         If File.Exists(System.IO.Path.Combine(DataPath, id_firme.ToString)) = False Then
@@ -245,11 +245,11 @@ Module Module1
             MainDir = Directory.CreateDirectory(System.IO.Path.Combine(DataPath, id_firme.ToString))
             MainDir.Attributes = FileAttributes.Normal
             Security = MainDir.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             MainDir.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString))
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString), Security)
         End If
 
@@ -260,11 +260,11 @@ Module Module1
             FSDir = Directory.CreateDirectory(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija"))
             FSDir.Attributes = FileAttributes.Normal
             Security = FSDir.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             FSDir.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija"))
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija"), Security)
         End If
         If Not Directory.Exists(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "OUT")) Then
@@ -272,24 +272,24 @@ Module Module1
             FSDirOut = Directory.CreateDirectory(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "OUT"))
             FSDirOut.Attributes = FileAttributes.Normal
             Security = FSDirOut.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             FSDirOut.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "OUT"))
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "OUT"), Security)
         End If
 
         If Not Directory.Exists(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "IN")) Then
-            Dim FSDirOIn As DirectoryInfo
-            FSDirOIn = Directory.CreateDirectory(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "IN"))
-            FSDirOIn.Attributes = FileAttributes.Normal
-            Security = FSDirOIn.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
-            FSDirOIn.SetAccessControl(Security)
+            Dim FSDirIn As DirectoryInfo
+            FSDirIn = Directory.CreateDirectory(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "IN"))
+            FSDirIn.Attributes = FileAttributes.Normal
+            Security = FSDirIn.GetAccessControl
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
+            FSDirIn.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "IN"))
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(System.IO.Path.Combine(DataPath, id_firme.ToString, "Fiskalizacija", "IN"), Security)
         End If
 
@@ -416,7 +416,7 @@ Module Module1
 
     End Function
 
-    Private Function FiskalizacijaDirektoriji(_StariPutDoBaze As String, DataPath As String, nesto As IdentityReference) As Byte
+    Private Function FiskalizacijaDirektoriji(_StariPutDoBaze As String, DataPath As String, korisnici As IdentityReference) As Byte
 
         Dim Security As DirectorySecurity
         If Not Directory.Exists(DataPath & "/Fiskalizacija") Then
@@ -424,11 +424,11 @@ Module Module1
             FSDir = Directory.CreateDirectory(DataPath & "/Fiskalizacija")
             FSDir.Attributes = FileAttributes.Normal
             Security = FSDir.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             FSDir.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(DataPath & "/Fiskalizacija")
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(DataPath & "/Fiskalizacija", Security)
         End If
 
@@ -438,24 +438,24 @@ Module Module1
             FSDirOut = Directory.CreateDirectory(DataPath & "/Fiskalizacija/OUT")
             FSDirOut.Attributes = FileAttributes.Normal
             Security = FSDirOut.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             FSDirOut.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(DataPath & "/Fiskalizacija/OUT")
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(DataPath & "/Fiskalizacija/OUT", Security)
         End If
 
         If Not Directory.Exists(DataPath & "/Fiskalizacija/IN") Then
-            Dim FSDirOIn As DirectoryInfo
-            FSDirOIn = Directory.CreateDirectory(DataPath & "/Fiskalizacija/IN")
-            FSDirOIn.Attributes = FileAttributes.Normal
-            Security = FSDirOIn.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
-            FSDirOIn.SetAccessControl(Security)
+            Dim FSDirIn As DirectoryInfo
+            FSDirIn = Directory.CreateDirectory(DataPath & "/Fiskalizacija/IN")
+            FSDirIn.Attributes = FileAttributes.Normal
+            Security = FSDirIn.GetAccessControl
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
+            FSDirIn.SetAccessControl(Security)
         Else
             Security = Directory.GetAccessControl(DataPath & "/Fiskalizacija/IN")
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(DataPath & "/Fiskalizacija/IN", Security)
         End If
 
@@ -466,11 +466,11 @@ Module Module1
                     FSDirCetrino = Directory.CreateDirectory(DataPath & "\" & i.ToString & "/Fiskalizacija")
                     FSDirCetrino.Attributes = FileAttributes.Normal
                     Security = FSDirCetrino.GetAccessControl
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                     FSDirCetrino.SetAccessControl(Security)
                 Else ' ako već postoji dajem ovlasti i tom foldu
                     Security = Directory.GetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija")
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                     Directory.SetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija", Security)
                 End If
 
@@ -479,24 +479,24 @@ Module Module1
                     FSDirOut = Directory.CreateDirectory(DataPath & "\" & i.ToString & "/Fiskalizacija/OUT")
                     FSDirOut.Attributes = FileAttributes.Normal
                     Security = FSDirOut.GetAccessControl
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                     FSDirOut.SetAccessControl(Security)
                 Else
                     Security = Directory.GetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija/OUT")
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                     Directory.SetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija/OUT", Security)
                 End If
 
                 If Not Directory.Exists(DataPath & "\" & i.ToString & "/Fiskalizacija/IN") Then
-                    Dim FSDirOIn As DirectoryInfo
-                    FSDirOIn = Directory.CreateDirectory(DataPath & "\" & i.ToString & "/Fiskalizacija/IN")
-                    FSDirOIn.Attributes = FileAttributes.Normal
-                    Security = FSDirOIn.GetAccessControl
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
-                    FSDirOIn.SetAccessControl(Security)
+                    Dim FSDirIn As DirectoryInfo
+                    FSDirIn = Directory.CreateDirectory(DataPath & "\" & i.ToString & "/Fiskalizacija/IN")
+                    FSDirIn.Attributes = FileAttributes.Normal
+                    Security = FSDirIn.GetAccessControl
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
+                    FSDirIn.SetAccessControl(Security)
                 Else
                     Security = Directory.GetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija/IN")
-                    Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                    Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                     Directory.SetAccessControl(DataPath & "\" & i.ToString & "/Fiskalizacija/IN", Security)
                 End If
 
@@ -505,7 +505,7 @@ Module Module1
 
     End Function
 
-    Private Function FilesSecurity(nesto As IdentityReference, DataPath As String, Optional subdirectories As Boolean = True) As Boolean
+    Private Function FilesSecurity(korisnici As IdentityReference, DataPath As String, Optional subdirectories As Boolean = True) As Boolean
         Dim bs As Boolean = True
         For Each File As String In {"Baza.db", "Auti.db", "Jezici.sqlite", "Poste.sqlite", "FakturiranjeLog.db", "Logo.png",
                           "Licenca.license", "KPD2025.xlsx"}
@@ -515,7 +515,7 @@ Module Module1
 
                 '============And this part will do the work ==========
                 Dim Security As FileSecurity = MyFile.GetAccessControl
-                Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+                Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                 MyFile.SetAccessControl(Security)
             End If
         Next
@@ -523,7 +523,7 @@ Module Module1
         If subdirectories = True Then
             For i As Integer = 1 To 100
                 If Not System.IO.Directory.Exists(DataPath & "\" & i.ToString) Then Exit For
-                bs = FilesSecurity(nesto, DataPath & "\" & i.ToString, False)
+                bs = FilesSecurity(korisnici, DataPath & "\" & i.ToString, False)
                 If bs = False Then Exit For
             Next
         End If
@@ -531,7 +531,7 @@ Module Module1
         Return bs
     End Function
 
-    Private Function MoveDirektoriji(_StariPutDoBaze As String, DataPath As String, nesto As IdentityReference) As Byte
+    Private Function MoveDirektoriji(_StariPutDoBaze As String, DataPath As String, korisnici As IdentityReference) As Byte
 
         If Not Directory.Exists(DataPath) Then
 
@@ -539,13 +539,13 @@ Module Module1
             FSDirMain = Directory.CreateDirectory(DataPath)
             FSDirMain.Attributes = FileAttributes.Normal
             Dim Security As DirectorySecurity = FSDirMain.GetAccessControl
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             FSDirMain.SetAccessControl(Security)
 
         Else
 
             Dim Security As DirectorySecurity = Directory.GetAccessControl(DataPath)
-            Security.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+            Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
             Directory.SetAccessControl(DataPath, Security)
 
         End If

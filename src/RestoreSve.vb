@@ -24,11 +24,11 @@ Public Class RestoreSve
     Public Sub DoWork()
         Try
 
-            Dim ed As IdentityReference
+            Dim korisnici As IdentityReference
             Console.WriteLine("Postavljam security...")
-            ed = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
+            korisnici = New SecurityIdentifier(WellKnownSidType.BuiltinUsersSid, Nothing)
 
-            ElevateDirectory(DataDirectory, ed)
+            ElevateDirectory(DataDirectory, korisnici)
 
             Console.WriteLine("Update baze...")
             Dim cl As New DatabaseInitializer(0, DataDirectory)
@@ -71,34 +71,34 @@ Public Class RestoreSve
         Return lRet
     End Function
 
-    Private Function ElevateDirectory(ByVal dirName As String, nesto As IdentityReference) As Boolean
+    Private Function ElevateDirectory(ByVal dirName As String, korisnici As IdentityReference) As Boolean
         Dim lRet As Boolean = True
 
         Dim _dirInfo As New DirectoryInfo(dirName)
 
         _dirInfo.Attributes = FileAttributes.Normal
         Dim _dirSecurity As DirectorySecurity = _dirInfo.GetAccessControl()
-        _dirSecurity.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
+        _dirSecurity.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
         _dirInfo.SetAccessControl(_dirSecurity)
-        ElevateFiles(dirName, nesto)
+        ElevateFiles(dirName, korisnici)
 
         For Each folder As String In Directory.GetDirectories(dirName)
-            ElevateDirectory(folder, nesto)
+            ElevateDirectory(folder, korisnici)
         Next
 
         Return lRet
     End Function
 
-    Public Function ElevateFiles(ByVal dirName As String, nesto As IdentityReference) As Boolean
+    Public Function ElevateFiles(ByVal dirName As String, korisnici As IdentityReference) As Boolean
         Dim lRet As Boolean
         For Each strFile As String In Directory.GetFiles(dirName)
 
-            Dim _dirInfo As New FileInfo(strFile)
+            Dim _fileInfo As New FileInfo(strFile)
 
-            _dirInfo.Attributes = FileAttributes.Normal
-            Dim _dirSecurity As FileSecurity = _dirInfo.GetAccessControl()
-            _dirSecurity.AddAccessRule(New FileSystemAccessRule(nesto, FileSystemRights.FullControl, AccessControlType.Allow))
-            _dirInfo.SetAccessControl(_dirSecurity)
+            _fileInfo.Attributes = FileAttributes.Normal
+            Dim _fileSecurity As FileSecurity = _fileInfo.GetAccessControl()
+            _fileSecurity.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
+            _fileInfo.SetAccessControl(_fileSecurity)
 
         Next
 
