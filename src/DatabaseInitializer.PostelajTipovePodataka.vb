@@ -12,13 +12,11 @@ Partial Public Class DatabaseInitializer
     ''' connection, because every branch calls ExecuteNonQuery on it.
     ''' </summary>
     Private Function PostelajTipovePodataka(_table_name As String, dbKomanda As SQLiteCommand) As Boolean
-        Dim _result As Boolean
-
         ' A name that matches no Case runs nothing and raises no error. The SQL never embeds
         ' _table_name; it is only compared with the literals below, so only these fixed tables can
         ' be rebuilt.
         Select Case _table_name
-            Case "Artikli" ''ok
+            Case "Artikli"
                 ' All four statements go out as one command text separated by semicolons, and
                 ' System.Data.SQLite runs them one after another. No transaction is opened here.
                 ' Unless the caller already holds one on the connection, a failing INSERT leaves
@@ -49,7 +47,7 @@ Partial Public Class DatabaseInitializer
                 ' leaves the method. Only one Case branch runs per call.
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavnicaArtikli" ''ok
+            Case "DostavnicaArtikli"
                 ' Position-based copy of 21 columns. Skonto and SkontoPosto must already exist in
                 ' the old table. Their DEFAULT 0 does not replace NULLs copied across.
                 dbKomanda.CommandText = "ALTER TABLE [main].[DostavnicaArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_DostavnicaArtikli]" &
@@ -79,7 +77,7 @@ Partial Public Class DatabaseInitializer
                     " ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavnicaArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavnicaMaloArtikli" ''ok
+            Case "DostavnicaMaloArtikli"
 
                 ' Same 21-column layout as DostavnicaArtikli. The CREATE TABLE and the SELECT list
                 ' have to be changed together, column by column, or values land in the wrong
@@ -111,7 +109,7 @@ Partial Public Class DatabaseInitializer
                     " ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavnicaMaloArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavnicaNormativ" ''ok
+            Case "DostavnicaNormativ"
                 ' Every column is NOT NULL and none has a default, so one NULL anywhere in the old
                 ' rows fails the whole INSERT. With no primary key, duplicate rows are copied as
                 ' they are and receive fresh rowids.
@@ -128,7 +126,7 @@ Partial Public Class DatabaseInitializer
                     " ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavnicaNormativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavnicaMaloNormativ" ''ok
+            Case "DostavnicaMaloNormativ"
                 ' Same six NOT NULL columns as DostavnicaNormativ, with the same all-or-nothing
                 ' copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[DostavnicaMaloNormativ] RENAME TO [oXHFcGcd04oXHFcGcd04_DostavnicaMaloNormativ]" &
@@ -144,7 +142,7 @@ Partial Public Class DatabaseInitializer
                     " ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavnicaMaloNormativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Dostavnice" ''ok
+            Case "Dostavnice"
                 ' Position-based copy of 28 columns, from storno through Skonto. DATETIME and
                 ' DECIMAL get NUMERIC affinity in SQLite, so copied values can end up stored as
                 ' INTEGER, REAL or TEXT depending on what converts without loss.
@@ -184,7 +182,7 @@ Partial Public Class DatabaseInitializer
                     " FROM [main].[oXHFcGcd04oXHFcGcd04_Dostavnice] ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Dostavnice]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavniceMalo" ''ok
+            Case "DostavniceMalo"
                 ' The temporary name is the one the Dostavnice case also uses. Each branch drops
                 ' it at its end, so the two work when run one after the other. A copy left behind
                 ' by either one blocks the rename in both.
@@ -224,7 +222,7 @@ Partial Public Class DatabaseInitializer
                     " FROM [main].[oXHFcGcd04oXHFcGcd04_Dostavnice] ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Dostavnice]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavniceDobavljaca" ''ok
+            Case "DostavniceDobavljaca"
 
                 ' Position-based copy of 21 columns, from ID through IDOperater. Kvacica, Jedinica
                 ' and Tecaj are NOT NULL, so NULLs in the old rows stop the copy.
@@ -257,7 +255,7 @@ Partial Public Class DatabaseInitializer
                         ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavniceDobavljaca]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "DostavniceDobavljacaArtikli" ''ok
+            Case "DostavniceDobavljacaArtikli"
                 ' Here the INSERT names its 21 target columns explicitly. MaloprodajnaCijena is
                 ' left out, so the old table does not need it, and every copied row gets NULL
                 ' there because the column has no DEFAULT.
@@ -292,7 +290,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_DostavniceDobavljacaArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaArtikli" ''ok
+            Case "FakturaArtikli"
                 ' Same 21-column layout as DostavnicaArtikli, with IDFaktura in place of
                 ' IDDostavnica. The SELECT order must match the CREATE order exactly.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaArtikli]" &
@@ -322,7 +320,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaArtikliMalo" ''ok
+            Case "FakturaArtikliMalo"
                 ' Same layout and copy order as FakturaArtikli. The two lists must change
                 ' together.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaArtikliMalo] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaArtikliMalo]" &
@@ -352,7 +350,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaArtikliMalo]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaDostavnice" ''ok
+            Case "FakturaDostavnice"
                 ' Link table with no primary key and three NOT NULL columns. Duplicate pairs are
                 ' copied unchanged, and a NULL in any of them fails the copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaDostavnice] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaDostavnice]" &
@@ -362,7 +360,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaDostavnice]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaMaloDostavnice" ''ok
+            Case "FakturaMaloDostavnice"
                 ' Shares the FakturaDostavnice temporary name, so the two branches can only run
                 ' one after the other, each dropping the copy before the next rename.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaMaloDostavnice] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaDostavnice]" &
@@ -372,7 +370,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaDostavnice]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaMaloNormativ" ''ok
+            Case "FakturaMaloNormativ"
                 ' Six NOT NULL columns with no defaults and no primary key.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaMaloNormativ] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ]" &
                     ";CREATE TABLE [main].[FakturaMaloNormativ] ([IDFakturaArtikli] INTEGER NOT NULL ," &
@@ -382,7 +380,7 @@ Partial Public Class DatabaseInitializer
                         ",[rbr] FROM [main].[oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturaNormativ" ''ok
+            Case "FakturaNormativ"
                 ' Renames to the FakturaMaloNormativ temporary name. The same rule applies: both
                 ' branches rely on the other having dropped that copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturaNormativ] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ]" &
@@ -393,7 +391,7 @@ Partial Public Class DatabaseInitializer
                         ",[rbr] FROM [main].[oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturaMaloNormativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Fakture" ''ok
+            Case "Fakture"
                 ' Position-based copy of 25 columns, from IDPonuda through Skonto. IspisJezik,
                 ' Jedinica and Tecaj are NOT NULL, so NULLs in the old rows fail the copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Fakture] RENAME TO [oXHFcGcd04oXHFcGcd04_Fakture]" &
@@ -409,7 +407,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_Fakture];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Fakture]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FaktureMalo" ''ok
+            Case "FaktureMalo"
                 ' Uses the same temporary name as the Fakture case, so a leftover copy from either
                 ' branch blocks both.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FaktureMalo] RENAME TO [oXHFcGcd04oXHFcGcd04_Fakture]" &
@@ -425,7 +423,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_Fakture];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Fakture]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FakturePlacanje" ''ok
+            Case "FakturePlacanje"
                 ' ID is the rowid alias, so payment rows keep their keys. IDFakture, Datum, Iznos
                 ' and rbr must be non-NULL in every old row.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FakturePlacanje] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturePlacanje]" &
@@ -435,7 +433,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturePlacanje]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FaktureMaloPlacanje" ''ok
+            Case "FaktureMaloPlacanje"
                 ' Shares the FakturePlacanje temporary name.
                 dbKomanda.CommandText = "ALTER TABLE [main].[FaktureMaloPlacanje] RENAME TO [oXHFcGcd04oXHFcGcd04_FakturePlacanje]" &
                     ";CREATE TABLE [main].[FaktureMaloPlacanje] ([ID] INTEGER PRIMARY KEY  NOT NULL ,[IDFakture] INTEGER NOT NULL ," &
@@ -444,7 +442,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FakturePlacanje]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Fondovi" ''ok
+            Case "Fondovi"
                 ' NVARCHAR contains "CHAR", so Naziv gets TEXT affinity. Sustav, Aktivan and
                 ' Uvjetan are NOT NULL, and their defaults do not apply to copied NULLs.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Fondovi] RENAME TO [oXHFcGcd04oXHFcGcd04_Fondovi]" &
@@ -456,7 +454,7 @@ Partial Public Class DatabaseInitializer
                         "[Aktivan],[Uvjetan] FROM [main].[oXHFcGcd04oXHFcGcd04_Fondovi];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Fondovi]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "FondoviPrometi" ''ok
+            Case "FondoviPrometi"
                 ' IDDokument and VrstaDokument carry DEFAULT (-1), but they are selected
                 ' explicitly, so NULLs in the old rows fail the NOT NULL check instead of becoming
                 ' -1.
@@ -465,7 +463,7 @@ Partial Public Class DatabaseInitializer
                     "INSERT INTO [main].[FondoviPrometi] SELECT [ID],[IDFond],[IDDokument],[VrstaDokument],[Datum],[Iznos],[Komentar],[IDPrometParent] FROM [main].[oXHFcGcd04oXHFcGcd04_FondoviPrometi] ;DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_FondoviPrometi]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Mjere" ''ok
+            Case "Mjere"
                 ' Two columns, copied by position.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Mjere] RENAME TO [oXHFcGcd04oXHFcGcd04_Mjere]" &
                 ";CREATE TABLE [main].[Mjere] ([ID] INTEGER PRIMARY KEY ,[Naziv] TEXT);" &
@@ -497,7 +495,7 @@ Partial Public Class DatabaseInitializer
                 " FROM [main].[oXHFcGcd04oXHFcGcd04_NarudzbenicaArtikli];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_NarudzbenicaArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Normativ" ''ok
+            Case "Normativ"
                 ' Sifra and Naziv are NOT NULL with no default. One old row missing either one
                 ' fails the copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Normativ] RENAME TO [oXHFcGcd04oXHFcGcd04_Normativ]" &
@@ -506,7 +504,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Normativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "NormativArtikli" ''ok
+            Case "NormativArtikli"
                 ' Every column is NOT NULL, including Rabat, and none has a default.
                 dbKomanda.CommandText = "ALTER TABLE [main].[NormativArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_NormativArtikli]" &
                     ";CREATE TABLE [main].[NormativArtikli] ([ID] INTEGER PRIMARY KEY  NOT NULL ,[IDNormativ] INTEGER NOT NULL ," &
@@ -515,7 +513,7 @@ Partial Public Class DatabaseInitializer
                     ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_NormativArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "NormativPravi" ''ok
+            Case "NormativPravi"
                 ' IDFond is the only column that may be NULL. The others must be set in every old
                 ' row.
                 dbKomanda.CommandText = "ALTER TABLE [main].[NormativPravi] RENAME TO [oXHFcGcd04oXHFcGcd04_NormativPravi]" &
@@ -532,7 +530,7 @@ Partial Public Class DatabaseInitializer
                     "DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_NormativPraviArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Operateri" ''ok
+            Case "Operateri"
                 ' Eleven columns, copied by position and unchanged, including Lozinka. Ovlast and
                 ' Aktivan are nullable, so their DEFAULT (1) does not touch copied NULLs.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Operateri] RENAME TO [oXHFcGcd04oXHFcGcd04_Operateri]" &
@@ -580,7 +578,7 @@ Partial Public Class DatabaseInitializer
                         "[RabatPosto],[rbr],[DodatniTekst] FROM [main].[oXHFcGcd04oXHFcGcd04_PeriodOsnovniArtikli];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_PeriodOsnovniArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Periodicni" ''ok
+            Case "Periodicni"
                 ' Position-based copy of 16 columns. The nine columns from Datum through SDUMD are
                 ' NOT NULL with no default, so every old row must have them set.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Periodicni] RENAME TO [oXHFcGcd04oXHFcGcd04_Periodicni]" &
@@ -646,7 +644,7 @@ Partial Public Class DatabaseInitializer
                         " SELECT [ID],[Naziv],[Stopa],[Stopa1] FROM [main].[oXHFcGcd04oXHFcGcd04_Porezi];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Porezi]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "PovratDobavljaciArtikli" ''ok
+            Case "PovratDobavljaciArtikli"
                 ' Ten columns, copied by position, with ID as the rowid.
                 dbKomanda.CommandText = "ALTER TABLE [main].[PovratDobavljaciArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_PovratDobavljaciArtikli]" &
                     ";CREATE TABLE [main].[PovratDobavljaciArtikli] ([ProdCijena] DECIMAL,[NabCijena] DECIMAL,[Kolicina] DECIMAL,[ID] INTEGER PRIMARY KEY ," &
@@ -655,7 +653,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_PovratDobavljaciArtikli];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_PovratDobavljaciArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "PovratDobavljacima" ''ok
+            Case "PovratDobavljacima"
                 ' Eight columns. IDOperater is nullable, so DEFAULT (-1) does not fill copied
                 ' NULLs.
                 dbKomanda.CommandText = "ALTER TABLE [main].[PovratDobavljacima] RENAME TO [oXHFcGcd04oXHFcGcd04_PovratDobavljacima]" &
@@ -665,7 +663,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_PovratDobavljacima];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_PovratDobavljacima]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "PovratKupciArtikli" ''ok
+            Case "PovratKupciArtikli"
                 ' Same ten-column layout as PovratDobavljaciArtikli.
                 dbKomanda.CommandText = "ALTER TABLE [main].[PovratKupciArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_PovratKupciArtikli]" &
                 ";CREATE TABLE [main].[PovratKupciArtikli] ([ProdCijena] DECIMAL,[NabCijena] DECIMAL,[Kolicina] DECIMAL" &
@@ -730,7 +728,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_RateOsnovniArtikli];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_RateOsnovniArtikli]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "RateOsnovniArtikliNormativ" ''ok
+            Case "RateOsnovniArtikliNormativ"
                 ' Five NOT NULL columns, no primary key.
                 dbKomanda.CommandText = "ALTER TABLE [main].[RateOsnovniArtikliNormativ] RENAME TO [oXHFcGcd04oXHFcGcd04_RateOsnovniArtikliNormativ]" &
                     ";CREATE TABLE [main].[RateOsnovniArtikliNormativ] ([IDRateOsnovniArtikli] INTEGER NOT NULL ,[IDArtikal] INTEGER NOT NULL " &
@@ -739,7 +737,7 @@ Partial Public Class DatabaseInitializer
                         ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_RateOsnovniArtikliNormativ]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Tecaj" ''ok
+            Case "Tecaj"
                 ' Five NOT NULL columns. ID keeps its value as the rowid.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Tecaj] RENAME TO [oXHFcGcd04oXHFcGcd04_Tecaj]" &
                     ";CREATE TABLE [main].[Tecaj] ([ID] INTEGER PRIMARY KEY  NOT NULL ,[IDValuta] INTEGER NOT NULL ,[Datum] DATETIME NOT NULL ," &
@@ -747,7 +745,7 @@ Partial Public Class DatabaseInitializer
                 "INSERT INTO [main].[Tecaj] SELECT [ID],[IDValuta],[Datum],[Jedinica],[Iznos]" &
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_Tecaj];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Tecaj]"
                 dbKomanda.ExecuteNonQuery()
-            Case "UFakture" ''ok
+            Case "UFakture"
                 ' Position-based copy of 24 columns in this table's own order, which starts with
                 ' Rabat. The SELECT must follow that order, not the one used for the other invoice
                 ' tables.
@@ -763,7 +761,7 @@ Partial Public Class DatabaseInitializer
                         ";DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_UFakture]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "UFaktureArtikli" ''ok
+            Case "UFaktureArtikli"
                 ' Position-based copy of 21 columns. The DEFAULT (1) on artikal never applies
                 ' during the copy, because the column is selected.
                 dbKomanda.CommandText = "ALTER TABLE [main].[UFaktureArtikli] RENAME TO [oXHFcGcd04oXHFcGcd04_UFaktureArtikli]" &
@@ -786,7 +784,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_UFakturePlacanje];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_UFakturePlacanje]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Usluge" ''ok
+            Case "Usluge"
                 ' Nine columns, copied by position.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Usluge] RENAME TO [oXHFcGcd04oXHFcGcd04_Usluge]" &
                     ";CREATE TABLE [main].[Usluge] ([Cijena] DECIMAL,[Grupa] INTEGER,[ID] INTEGER PRIMARY KEY ,[Mjera] INTEGER,[Naziv] TEXT,[Sifra] TEXT,[tbp] INTEGER,[Dodatno] TEXT,[IDFond] INTEGER);" &
@@ -794,7 +792,7 @@ Partial Public Class DatabaseInitializer
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_Usluge];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Usluge]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Valute" ''ok
+            Case "Valute"
                 ' The four print-name columns are NOT NULL DEFAULT (''). An old row with NULL in
                 ' them fails the copy instead of receiving ''.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Valute] RENAME TO [oXHFcGcd04oXHFcGcd04_Valute]" &
@@ -805,7 +803,7 @@ Partial Public Class DatabaseInitializer
                     "[PodNazivIspisMnozina] FROM [main].[oXHFcGcd04oXHFcGcd04_Valute];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Valute]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "Zabiljeske" ''ok
+            Case "Zabiljeske"
                 ' Rtf is NOT NULL with no default.
                 dbKomanda.CommandText = "ALTER TABLE [main].[Zabiljeske] RENAME TO [oXHFcGcd04oXHFcGcd04_Zabiljeske]" &
                     ";CREATE TABLE [main].[Zabiljeske] ([ID] INTEGER PRIMARY KEY  NOT NULL ,[Rtf] TEXT NOT NULL ,[Datum] DATETIME," &
@@ -815,14 +813,14 @@ Partial Public Class DatabaseInitializer
                 dbKomanda.ExecuteNonQuery()
 
 
-            Case "Zirac" ''ok
+            Case "Zirac"
                 dbKomanda.CommandText = "ALTER TABLE [main].[Zirac] RENAME TO [oXHFcGcd04oXHFcGcd04_Zirac]" &
                     ";CREATE TABLE [main].[Zirac] ([ID] INTEGER PRIMARY KEY  NOT NULL ,[Ziro] TEXT NOT NULL ,[Pocetno] DECIMAL NOT NULL  DEFAULT ('0') ,[Banka] TEXT,[DatumOtvoren] DATETIME);" &
                 "INSERT INTO [main].[Zirac] SELECT [ID],[Ziro],[Pocetno],[Banka],[DatumOtvoren]" &
                         " FROM [main].[oXHFcGcd04oXHFcGcd04_Zirac];DROP TABLE [main].[oXHFcGcd04oXHFcGcd04_Zirac]"
                 dbKomanda.ExecuteNonQuery()
 
-            Case "ZiracPromet" ''ok
+            Case "ZiracPromet"
                 ' DATE gives Datum NUMERIC affinity, like DATETIME elsewhere. VrstaDokumenta and
                 ' IDZirac are NOT NULL, so old NULLs stop the copy.
                 dbKomanda.CommandText = "ALTER TABLE [main].[ZiracPromet] RENAME TO [oXHFcGcd04oXHFcGcd04_ZiracPromet]" &

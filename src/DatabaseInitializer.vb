@@ -123,7 +123,6 @@ Partial Public Class DatabaseInitializer
             strSQLGreska = String.Empty
 
 
-            strKonekcija = String.Empty
             strKonekcija = String.Format("Data Source={0}\Jezici.sqlite;Version=3;New=True;Compress=True", AplicationdataPath).Replace("\", "/")
             Using dbConekcija As New SQLiteConnection(strKonekcija)
                 Try

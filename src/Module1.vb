@@ -21,9 +21,6 @@ Module Module1
         If strArg.Length = 0 Then
             Dim _DataPath As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Drabera d.o.o.", "DrabeRauriranje")
 
-            Dim di As System.IO.DriveInfo = New System.IO.DriveInfo(System.IO.Path.GetPathRoot(_DataPath))
-            Dim dt As System.IO.DriveType = di.DriveType
-
             strArg = "UPDATE*0*0"
             For i As Integer = 1 To 100
                 If System.IO.Directory.Exists(System.IO.Path.Combine(_DataPath, i.ToString)) Then
@@ -81,19 +78,19 @@ Module Module1
                     Dim podaci() As String = args(1).Split("¸".ToCharArray)
                     MoveDirektoriji(podaci(0), podaci(1), korisnici)
                     FiskalizacijaDirektoriji(podaci(0), podaci(1), korisnici)
-                    Dim otv As New DatabaseInitializer(0, args(1).Split("¸".ToCharArray)(1))
+                    Dim otv As New DatabaseInitializer(0, podaci(1))
 
                     Try
                         For i As Integer = 1 To 100
-                            If File.Exists(args(1).Split("¸".ToCharArray)(1) & "\" & i.ToString & "\Baza.db") = False Then Exit For
-                            Dim otv1 As New DatabaseInitializer(i, System.IO.Path.Combine(args(1).Split("¸".ToCharArray)(1), i.ToString))
+                            If File.Exists(podaci(1) & "\" & i.ToString & "\Baza.db") = False Then Exit For
+                            Dim otv1 As New DatabaseInitializer(i, System.IO.Path.Combine(podaci(1), i.ToString))
 
                         Next
                     Catch ex As Exception
                         MsgBox(ex.Message)
                     End Try
 
-                    FilesSecurity(korisnici, args(1).Split("¸".ToCharArray)(1))
+                    FilesSecurity(korisnici, podaci(1))
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
@@ -513,7 +510,6 @@ Module Module1
                 Dim MyFile As New FileInfo(DataPath & "\" & File)
                 MyFile.Attributes = FileAttributes.Normal
 
-                '============And this part will do the work ==========
                 Dim Security As FileSecurity = MyFile.GetAccessControl
                 Security.AddAccessRule(New FileSystemAccessRule(korisnici, FileSystemRights.FullControl, AccessControlType.Allow))
                 MyFile.SetAccessControl(Security)
